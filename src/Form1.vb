@@ -78,6 +78,24 @@ Public Class Form1
             DataGridViewRec.Rows.Add(i, "", "", "", "")
         Next
 
+        ' Column 2 is English and column 3 Chinese; column 0 is unused.
+        LabelText = New String(,) {{"", "", "Data Input：", "数据输入："}, {"", "", "Calculation Result:", "计算结果："}, {"", "", "CIE" & vbCrLf & "1931", "色品" & vbCrLf & "坐标"}, {"", "", "T" & vbCrLf & "S" & vbCrLf & "V", "三" & vbCrLf & "刺" & vbCrLf & "激" & vbCrLf & "值"}, {"", "", "UCS" & vbCrLf & "1976", "均匀" & vbCrLf & "色度"}}
+        ButtonText = New String(,) {{"", "", "Chinese", "英文"}, {"", "", "Help", "帮助"}, {"", "", "Calculate", "计算"}, {"", "", "Draw Point", "描点"}, {"", "", "Clr Input", "清除输入"}, {"", "", "Clr Rec", "清除记录"}, {"", "", "Clr Point", "清除点"}, {"", "", "Exp Graph", "导出图像"}, {"", "", "1nm per data point", "每点间隔1nm"}, {"", "", "5nm per data point", "每点间隔5nm"}}
+        GroupBoxText = New String() {"", "", "Data Format", "数据格式"}
+        MessageTitleText = New String(,) {{"", "", "Information", "提示"}, {"", "", "Warning", "警告"}, {"", "", "Error", "错误"}, {"", "", "Export Graph", "导出图像"}, {"", "", "Help", "帮助"}, {"", "", "CIE1931 Chromaticity Coordinate Calculation", "CIE1931色品坐标计算"}}
+        MessageInfoText = New String(,) {{"", "", "There is no data to calculate.", "没有可计算的数据。"}, {"", "", "Please choose a data format.", "请选择数据格式。"}, {"", "", "Please enter both x and y.", "请输入x和y。"}}
+        MessageExclamText = New String(,) {{"", "", "This character is not allowed: ", "不允许的字符："}, {"", "", "ASCII code: ", "ASCII码："}}
+        MessageErrorText = New String(,) {{"", "", "The wavelength step does not match the chosen data format.", "波长间隔与所选数据格式不符。"}, {"", "", "A data line has no space between wavelength and intensity.", "数据行的波长与强度之间没有空格。"}}
+        HelpText = New String() {"", "",
+            "Type or paste the spectrum into the Data Input box, one line per point: wavelength intensity, separated by a space, tab or comma. Header lines before the data are skipped." & vbCrLf & vbCrLf &
+            "Choose 1nm or 5nm per data point to match the wavelength step, then click Calculate: X, Y, Z, x, y, u', v' and the peak are shown and kept as the next history row." & vbCrLf & vbCrLf &
+            "Draw Point plots the x, y in the boxes on the CIE 1931 xy diagram; Clr Point removes the points; Exp Graph saves the diagram to an image file." & vbCrLf & vbCrLf &
+            "Double-click the Data Input label to open a text file. Click a history row to recall its input and values. Clr Input empties the box; Clr Rec empties the history.",
+            "在数据输入框中输入或粘贴光谱，每行一点：波长 强度，以空格、制表符或逗号分隔。数据前的标题行会被跳过。" & vbCrLf & vbCrLf &
+            "按波长间隔选择每点间隔1nm或5nm，然后点击计算：显示X、Y、Z、x、y、u'、v'和峰值，并记入下一行历史记录。" & vbCrLf & vbCrLf &
+            "描点在CIE 1931 xy色品图上标出框中的x、y；清除点去掉所标的点；导出图像把色品图保存为图像文件。" & vbCrLf & vbCrLf &
+            "双击数据输入标签可打开文本文件。点击历史记录的一行可取回其输入和数值。清除输入清空输入框；清除记录清空历史记录。"}
+
         For i = 0 To 4
             LabelText(i, 1) = LabelText(i, LangFlag)
         Next
@@ -257,7 +275,7 @@ Public Class Form1
             ' negative values and exponents such as 1E-3 stop the run, while 1E3 passes.
             Select Case (Asc(Mid(tmpStr, c, 1)) >= Asc("0") And Asc(Mid(tmpStr, c, 1)) <= Asc("9")) Or Asc(Mid(tmpStr, c, 1)) = Asc(".") Or Asc(Mid(tmpStr, c, 1)) = Asc(" ") Or Asc(Mid(tmpStr, c, 1)) = 9 Or Asc(Mid(tmpStr, c, 1)) = 10 Or Asc(Mid(tmpStr, c, 1)) = 13 Or Asc(Mid(tmpStr, c, 1)) = Asc("E") Or Asc(Mid(tmpStr, c, 1)) = Asc("e")
             Case False
-                MessageBox.Show(MessageExclamText(0, 1) & Mid(tmpStr, c, 1) & vbCrLf & MessageExclamText(1, 1) & Asc(Mid(tmpStr, c, 1)).ToString, MessageExclamText(1, 1), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                MessageBox.Show(MessageExclamText(0, 1) & Mid(tmpStr, c, 1) & vbCrLf & MessageExclamText(1, 1) & Asc(Mid(tmpStr, c, 1)).ToString, MessageTitleText(1, 1), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End Select
         Next
