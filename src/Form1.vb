@@ -61,6 +61,22 @@ Public Class Form1
 
         RadioBtn1nm.Checked = True
 
+        ' One row per nm from 360 to 830: wavelength, x-bar, y-bar, z-bar.
+        Dim tableRows() As String = IO.File.ReadAllLines(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "cie1931xyz.txt"))
+        ReDim cie1931xyz(470, 3)
+        For i = 0 To 470
+            Dim fields() As String = tableRows(i).Split(" "c)
+            For c As Integer = 0 To 3
+                cie1931xyz(i, c) = Val(fields(c))
+            Next
+        Next
+        ReDim strDataInput(10)
+        ReDim strTSV_X(10)
+        ReDim strTSV_Y(10)
+        ReDim strTSV_Z(10)
+        ReDim strUCS_up(10)
+        ReDim strUCS_vp(10)
+
         Axes_Width = 600
         ' 600 * 9 / 8 = 675 px, which at 0.8 / 600 per pixel spans 0.9 in y.
         Axes_Height = Axes_Width * 9 / 8
@@ -220,9 +236,9 @@ Public Class Form1
         Dim i, id, Strlen, j, LineLen, c As Integer
         Dim tmpStr As String
 
-        Strlen = Len(txtBoxDataInput.Text)
-
-        tmpStr = txtBoxDataInput.Text
+        ' Line ends become CR LF, the only ones the parser below knows.
+        tmpStr = txtBoxDataInput.Text.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
+        Strlen = Len(tmpStr)
         ' The totals are fields summed with +=, so they must be zeroed for each run.
         TSV_X = 0
         TSV_Y = 0
@@ -240,7 +256,7 @@ Public Class Form1
             ' Mid counts from 1 and Remove from 0, so Remove(Strlen - 1) drops the LF and
             ' Remove(Strlen - 2) drops the CR. For "1 2" plus CRLF (length 5) these are indexes 4
             ' and 3. Only CRLF pairs are stripped.
-            If Mid(tmpStr, Strlen, 1) = Chr(10) And Mid(tmpStr, Strlen - 1, 1) = Chr(13) Then
+            If Mid(tmpStr, Strlen, 1) = Chr(10) AndAlso Mid(tmpStr, Strlen - 1, 1) = Chr(13) Then
                 tmpStr = tmpStr.Remove(Strlen - 1, 1)
                 tmpStr = tmpStr.Remove(Strlen - 2, 1)
                 Strlen = Strlen - 2
@@ -261,7 +277,7 @@ Public Class Form1
         If Asc(Mid(tmpStr, 1, 1)) < Asc("0") Or Asc(Mid(tmpStr, 1, 1)) > Asc("9") Then
             For i = 1 To Strlen
                 ' first cut off all the extra lines before the data
-                If CStr(Mid(tmpStr, i, 1)) = Chr(10) And Asc(Mid(tmpStr, i + 1, 1)) >= Asc("0") And Asc(Mid(tmpStr, i + 1, 1)) <= Asc("9") Then
+                If CStr(Mid(tmpStr, i, 1)) = Chr(10) AndAlso Asc(Mid(tmpStr, i + 1, 1)) >= Asc("0") AndAlso Asc(Mid(tmpStr, i + 1, 1)) <= Asc("9") Then
                     tmpStr = tmpStr.Remove(0, i)
                     Strlen = Strlen - i
                     Exit For
@@ -284,16 +300,16 @@ Public Class Form1
         ' find Start of lines
         i = 1
         j = 0
+        ReDim pdata(UBound(Split(tmpStr, vbCrLf)), 1)
 
         ' i stays 1 because each consumed line is removed from the front. For "380 0.12" plus
         ' CRLF, id = 3 and LineLen = 8, so Mid(1, 3) reads 380, Mid(5, 4) reads 0.12, and
-        ' Remove(0, 10) drops the line with its CRLF. Bare LF line ends are not found by
-        ' IndexOf(vbCrLf).
+        ' Remove(0, 10) drops the line with its CRLF.
         Do While (i < Strlen)
             id = tmpStr.IndexOf(" ")
             LineLen = tmpStr.IndexOf(vbCrLf)
 
-            If id > 0 And LineLen > 0 Then 'detect space and crlf
+            If id > 0 And id < LineLen Then 'detect space and crlf
                 pdata(j, 0) = CDbl(Mid(tmpStr, i, id))
                 pdata(j, 1) = CDbl(Mid(tmpStr, (i + id + 1), (LineLen - id - 1)))
 
@@ -306,7 +322,7 @@ Public Class Form1
                 pdata(j, 1) = CDbl(Mid(tmpStr, (i + id + 1), (Strlen - id - 1)))
 
                 Exit Do
-            ElseIf id = -1 And LineLen > 0 Then  ' no space and more than 1 data left
+            Else  ' no space in this line
                 MessageBox.Show(MessageErrorText(1, 1), MessageTitleText(2, 1), MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If

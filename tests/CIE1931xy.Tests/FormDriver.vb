@@ -40,4 +40,33 @@ Module FormDriver
         t.Dispose()
         Return shown
     End Function
+
+    ''' <summary>
+    ''' Runs the action, which opens the form's named file dialog, and answers the dialog with the
+    ''' path: Mono's dialog is a form of its own, so its file name box and its Open or Save button
+    ''' are driven as a user would.
+    ''' </summary>
+    Sub AnswerFileDialog(f As Form, dialogName As String, path As String, action As Action)
+        Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim dialog As FileDialog = CType(f.GetType().GetField("_" & dialogName, flags).GetValue(f), FileDialog)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick,
+            Sub()
+                Dim dialogForm As Form = CType(GetType(FileDialog).GetField("form", flags).GetValue(dialog), Form)
+                If dialogForm IsNot Nothing AndAlso dialogForm.Visible Then
+                    t.Stop()
+                    CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = path
+                    CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
+                End If
+            End Sub
+        t.Start()
+        action()
+        t.Stop()
+        t.Dispose()
+    End Sub
+
+    ''' <summary>Calls a control's protected event raiser, as a mouse click on it would.</summary>
+    Sub Raise(c As Control, method As String, e As EventArgs)
+        c.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+    End Sub
 End Module
