@@ -83,6 +83,39 @@ Public Class Form1
         ' 600 / 40 = 15 px, and 15 * 0.8 / 600 = 0.02.
         Grid_Width = Axes_Width / 40   ' grids represent 0.02 unit
         pixelperxy = 0.8 / Axes_Width  ' pixel per cc
+
+        ' The axes' top-left corner, with room on the left and below for the axis values.
+        O = New Point(50, 20)
+        ReDim ccxy1931(470, 1)
+        Dim locus(470) As Point
+        For i = 0 To 470
+            ccxy1931(i, 0) = cie1931xyz(i, 1) / (cie1931xyz(i, 1) + cie1931xyz(i, 2) + cie1931xyz(i, 3))
+            ccxy1931(i, 1) = cie1931xyz(i, 2) / (cie1931xyz(i, 1) + cie1931xyz(i, 2) + cie1931xyz(i, 3))
+            locus(i) = New Point(O.X + ccxy1931(i, 0) / pixelperxy, O.Y + Axes_Height - ccxy1931(i, 1) / pixelperxy)
+        Next
+
+        ' The diagram is drawn once on a copy of the background picture. Canvas, a clone of it,
+        ' takes the points.
+        Bgimage = New Bitmap(My.Resources.Resources.CIE1931xy)
+        Dim g As Graphics = Graphics.FromImage(Bgimage)
+        For i = 0 To Axes_Width Step Grid_Width
+            g.DrawLine(Pens.LightGray, O.X + i, O.Y, O.X + i, O.Y + Axes_Height)
+        Next
+        For i = 0 To Axes_Height Step Grid_Width
+            g.DrawLine(Pens.LightGray, O.X, O.Y + i, O.X + Axes_Width, O.Y + i)
+        Next
+        ' axis values every 0.1, which is 5 grids
+        For i = 0 To 9
+            If i <= 8 Then g.DrawString((i / 10).ToString("0.0"), Me.Font, Brushes.Black, O.X + i * 5 * Grid_Width - 9, O.Y + Axes_Height + 4)
+            g.DrawString((i / 10).ToString("0.0"), Me.Font, Brushes.Black, O.X - 24, O.Y + Axes_Height - i * 5 * Grid_Width - 6)
+        Next
+        g.DrawLine(Pens.Black, O.X, O.Y, O.X, O.Y + Axes_Height)
+        g.DrawLine(Pens.Black, O.X, O.Y + Axes_Height, O.X + Axes_Width, O.Y + Axes_Height)
+        ' the spectral locus, closed by the line of purples
+        g.DrawPolygon(Pens.Black, locus)
+        g.Dispose()
+        Canvas = CType(Bgimage.Clone, Bitmap)
+        picBoxCIEGraph.Image = Canvas
         ' Column 2 or 3 of each text table holds one language. Column 1 is the live copy that
         ' every caption and message reads.
         LangFlag = 2               'language selection
@@ -175,9 +208,19 @@ Public Class Form1
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             Try
                 strFilename = SaveFileDialog1.FileName
-                ' Save is given no ImageFormat, so the extension chosen in the dialog does not set
-                ' the encoding.
-                Canvas.Save(strFilename)
+                ' The type chosen in the dialog sets the encoding; All Files keeps the default.
+                Select Case SaveFileDialog1.FilterIndex
+                    Case 1
+                        Canvas.Save(strFilename, ImageFormat.Tiff)
+                    Case 2
+                        Canvas.Save(strFilename, ImageFormat.Bmp)
+                    Case 3
+                        Canvas.Save(strFilename, ImageFormat.Png)
+                    Case 4
+                        Canvas.Save(strFilename, ImageFormat.Jpeg)
+                    Case Else
+                        Canvas.Save(strFilename)
+                End Select
             Catch ex As Exception
                 MessageBox.Show(ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try

@@ -43,10 +43,10 @@ Module FormDriver
 
     ''' <summary>
     ''' Runs the action, which opens the form's named file dialog, and answers the dialog with the
-    ''' path: Mono's dialog is a form of its own, so its file name box and its Open or Save button
+    ''' path and, given its index, a file type: Mono's dialog is a form of its own, so its file type and name boxes and its Open or Save button
     ''' are driven as a user would.
     ''' </summary>
-    Sub AnswerFileDialog(f As Form, dialogName As String, path As String, action As Action)
+    Sub AnswerFileDialog(f As Form, dialogName As String, path As String, action As Action, Optional typeIndex As Integer = -1)
         Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
         Dim dialog As FileDialog = CType(f.GetType().GetField("_" & dialogName, flags).GetValue(f), FileDialog)
         Dim t As New Timer With {.Interval = 200}
@@ -55,6 +55,7 @@ Module FormDriver
                 Dim dialogForm As Form = CType(GetType(FileDialog).GetField("form", flags).GetValue(dialog), Form)
                 If dialogForm IsNot Nothing AndAlso dialogForm.Visible Then
                     t.Stop()
+                    If typeIndex >= 0 Then CType(GetType(FileDialog).GetField("fileTypeComboBox", flags).GetValue(dialog), ComboBox).SelectedIndex = typeIndex
                     CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = path
                     CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
                 End If

@@ -8,7 +8,7 @@ Public Class StartTests
     End Function
 
     <Fact>
-    Sub StartShowsEnglishCaptionsAndTenEmptyRows()
+    Sub StartShowsEnglishCaptionsTenEmptyRowsAndTheDiagram()
         Using f = StartForm()
             Assert.Equal(English, CaptionsOf(f))
             Assert.True(Ctl(Of RadioButton)(f, "RadioBtn1nm").Checked)
@@ -20,6 +20,9 @@ Public Class StartTests
                 Next
             Next
             Assert.True(grid.Rows(10).IsNewRow)
+            Dim diagram = CType(Ctl(Of PictureBox)(f, "picBoxCIEGraph").Image, Bitmap)
+            Assert.Equal(Color.Black.ToArgb(), diagram.GetPixel(50, 695).ToArgb()) ' the axes' origin
+            Assert.Equal(Color.Black.ToArgb(), diagram.GetPixel(303, 201).ToArgb()) ' the spectral locus at 555 nm
         End Using
     End Sub
 
