@@ -70,12 +70,6 @@ Public Class Form1
                 cie1931xyz(i, c) = Val(fields(c))
             Next
         Next
-        ReDim strDataInput(10)
-        ReDim strTSV_X(10)
-        ReDim strTSV_Y(10)
-        ReDim strTSV_Z(10)
-        ReDim strUCS_up(10)
-        ReDim strUCS_vp(10)
 
         Axes_Width = 600
         ' 600 * 9 / 8 = 675 px, which at 0.8 / 600 per pixel spans 0.9 in y.
@@ -89,8 +83,9 @@ Public Class Form1
         ReDim ccxy1931(470, 1)
         Dim locus(470) As Point
         For i = 0 To 470
-            ccxy1931(i, 0) = cie1931xyz(i, 1) / (cie1931xyz(i, 1) + cie1931xyz(i, 2) + cie1931xyz(i, 3))
-            ccxy1931(i, 1) = cie1931xyz(i, 2) / (cie1931xyz(i, 1) + cie1931xyz(i, 2) + cie1931xyz(i, 3))
+            Dim sum As Double = cie1931xyz(i, 1) + cie1931xyz(i, 2) + cie1931xyz(i, 3)
+            ccxy1931(i, 0) = cie1931xyz(i, 1) / sum
+            ccxy1931(i, 1) = cie1931xyz(i, 2) / sum
             locus(i) = New Point(O.X + ccxy1931(i, 0) / pixelperxy, O.Y + Axes_Height - ccxy1931(i, 1) / pixelperxy)
         Next
 
@@ -126,6 +121,8 @@ Public Class Form1
         For i = 1 To 10
             DataGridViewRec.Rows.Add(i, "", "", "", "")
         Next
+        ' The history arrays start as Clr Rec leaves them.
+        btnClrRec_Click(Nothing, EventArgs.Empty)
 
         ' Column 2 is English and column 3 Chinese; column 0 is unused.
         LabelText = New String(,) {{"", "", "Data Input：", "数据输入："}, {"", "", "Calculation Result:", "计算结果："}, {"", "", "CIE" & vbCrLf & "1931", "色品" & vbCrLf & "坐标"}, {"", "", "T" & vbCrLf & "S" & vbCrLf & "V", "三" & vbCrLf & "刺" & vbCrLf & "激" & vbCrLf & "值"}, {"", "", "UCS" & vbCrLf & "1976", "均匀" & vbCrLf & "色度"}}
