@@ -231,8 +231,10 @@ Public Class Form1
 
     Private Sub btnClrPoint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClrPoint.Click
         ' A clone is used so that drawing on Canvas leaves Bgimage unchanged for the next clear.
+        Dim oldCanvas As Bitmap = Canvas
         Canvas = CType(Bgimage.Clone, Bitmap)
         picBoxCIEGraph.Image = Canvas
+        oldCanvas.Dispose()
     End Sub
 
     Private Sub btnClrRec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClrRec.Click
@@ -397,20 +399,22 @@ Public Class Form1
                 End If
             Next
 
-            ' Offset is a field and is not reset here, so with no exact wavelength match it keeps
-            ' the previous run's value.
+            ' Offset is set before each search, past the table or past the data, so that a
+            ' spectrum with no wavelength in the table sums nothing.
             If pdata(0, 0) >= cie1931xyz(0, 0) Then
+                Offset = 471
                 ' find wavelength that first larger or equal to 380nm
                 ' i >= 470 cause wavelength is first large than 380
                 For i = 0 To 470
-                    If pdata(0, 0) = cie1931xyz(i, 0) Then
+                    If pdata(0, 0) <= cie1931xyz(i, 0) Then
                         Offset = i
                         Exit For
                     End If
                 Next
             Else
+                Offset = Data_Row + 1
                 For i = 0 To (Data_Row)
-                    If pdata(i, 0) = cie1931xyz(0, 0) Then
+                    If pdata(i, 0) >= cie1931xyz(0, 0) Then
                         Offset = i
                         Exit For
                     End If
@@ -421,7 +425,7 @@ Public Class Form1
             ' With Offset = 20, (470 - 20) / 5 = 90 and the last row used is 20 + 450 = 470.
             If pdata(0, 0) >= cie1931xyz(0, 0) Then
                 ' start wavelength(nm) >= 380
-                For i = 0 To (Math.Min(Data_Row, (470 - Offset) / 5))
+                For i = 0 To (Math.Min(Data_Row, Math.Floor((470 - Offset) / 5)))
                     TSV_X += pdata(i, 1) * cie1931xyz(i * 5 + Offset, 1)
                     TSV_Y += pdata(i, 1) * cie1931xyz(i * 5 + Offset, 2)
                     TSV_Z += pdata(i, 1) * cie1931xyz(i * 5 + Offset, 3)
@@ -446,17 +450,19 @@ Public Class Form1
             Next
 
             If pdata(0, 0) >= cie1931xyz(0, 0) Then
+                Offset = 471
                 ' find wavelength that first larger or equal to 380nm
                 ' i >= 470 cause wavelength is first large than 380
                 For i = 0 To 470
-                    If pdata(0, 0) = cie1931xyz(i, 0) Then
+                    If pdata(0, 0) <= cie1931xyz(i, 0) Then
                         Offset = i
                         Exit For
                     End If
                 Next
             Else
+                Offset = Data_Row + 1
                 For i = 0 To (Data_Row)
-                    If pdata(i, 0) = cie1931xyz(0, 0) Then
+                    If pdata(i, 0) >= cie1931xyz(0, 0) Then
                         Offset = i
                         Exit For
                     End If

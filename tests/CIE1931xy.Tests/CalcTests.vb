@@ -49,6 +49,13 @@ Public Class CalcTests
             Assert.Null(Calc(f, "nm,intensity" & vbCrLf & "550,0" & vbCrLf & "555,2" & vbCrLf & "560" & vbTab & "1" & vbCrLf))
             AssertClose({0.3497, 0.647, 1.6186002, 2.995, 0.015399998, 0.139, 0.5786}, Boxes(f))
             Assert.Equal(New Object() {1, 0.3497, 0.647, 555, 2.0}, Row(f, 0))
+
+            ' Off the table's 5 nm grid: 362 takes the 360 row, and 832 has no row.
+            Assert.Null(Calc(f, "357 0" & vbLf & "362 1"))
+            Assert.Equal("0.0001299", Ctl(Of TextBox)(f, "txtBoxTSVX").Text)
+            Assert.Null(Calc(f, EqualEnergy(362, 5, vbLf) & vbLf & "832 1"))
+            Assert.Null(Calc(f, "900 1" & vbLf & "905 1"))
+            Assert.Equal("0", Ctl(Of TextBox)(f, "txtBoxTSVX").Text)
         End Using
     End Sub
 
