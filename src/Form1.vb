@@ -30,9 +30,9 @@ Public Class Form1
         Dim penBp As New Pen(Color.Black, 1)
         Dim sbr As New SolidBrush(Color.Black)
 
-        ' Both boxes must be filled. Text that CDbl cannot read raises an exception out of this
-        ' handler.
-        If txtBoxCIEx.Text <> "" And txtBoxCIEy.Text <> "" Then
+        ' Both boxes must hold a number. An empty box or text that CDbl cannot read gets the
+        ' message below.
+        If IsNumeric(txtBoxCIEx.Text) And IsNumeric(txtBoxCIEy.Text) Then
             x = CDbl(txtBoxCIEx.Text)
             y = CDbl(txtBoxCIEy.Text)
 
@@ -347,28 +347,35 @@ Public Class Form1
         ' i stays 1 because each consumed line is removed from the front. For "380 0.12" plus
         ' CRLF, id = 3 and LineLen = 8, so Mid(1, 3) reads 380, Mid(5, 4) reads 0.12, and
         ' Remove(0, 10) drops the line with its CRLF.
-        Do While (i < Strlen)
-            id = tmpStr.IndexOf(" ")
-            LineLen = tmpStr.IndexOf(vbCrLf)
+        ' A field that CDbl cannot read, such as a third value on a line, is refused with the
+        ' conversion's message.
+        Try
+            Do While (i < Strlen)
+                id = tmpStr.IndexOf(" ")
+                LineLen = tmpStr.IndexOf(vbCrLf)
 
-            If id > 0 And id < LineLen Then 'detect space and crlf
-                pdata(j, 0) = CDbl(Mid(tmpStr, i, id))
-                pdata(j, 1) = CDbl(Mid(tmpStr, (i + id + 1), (LineLen - id - 1)))
+                If id > 0 And id < LineLen Then 'detect space and crlf
+                    pdata(j, 0) = CDbl(Mid(tmpStr, i, id))
+                    pdata(j, 1) = CDbl(Mid(tmpStr, (i + id + 1), (LineLen - id - 1)))
 
-                tmpStr = tmpStr.Remove(0, LineLen + 2)
-                ' reassign the strlen for each loop cause the string is increase reduced
-                Strlen = Len(tmpStr)
-                j = j + 1
-            ElseIf id > 0 And LineLen = -1 Then  ' detect space and only one data left
-                pdata(j, 0) = CDbl(Mid(tmpStr, i, id))
-                pdata(j, 1) = CDbl(Mid(tmpStr, (i + id + 1), (Strlen - id - 1)))
+                    tmpStr = tmpStr.Remove(0, LineLen + 2)
+                    ' reassign the strlen for each loop cause the string is increase reduced
+                    Strlen = Len(tmpStr)
+                    j = j + 1
+                ElseIf id > 0 And LineLen = -1 Then  ' detect space and only one data left
+                    pdata(j, 0) = CDbl(Mid(tmpStr, i, id))
+                    pdata(j, 1) = CDbl(Mid(tmpStr, (i + id + 1), (Strlen - id - 1)))
 
-                Exit Do
-            Else  ' no space in this line
-                MessageBox.Show(MessageErrorText(1, 1), MessageTitleText(2, 1), MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Exit Sub
-            End If
-        Loop
+                    Exit Do
+                Else  ' no space in this line
+                    MessageBox.Show(MessageErrorText(1, 1), MessageTitleText(2, 1), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
+                End If
+            Loop
+        Catch ex As InvalidCastException
+            MessageBox.Show(ex.Message, MessageTitleText(2, 1), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End Try
 
         ' Data_Row is the index of the last parsed row, not a count. The final line is stored at j
         ' without incrementing j, so three lines give j = 2 and rows 0 to 2.

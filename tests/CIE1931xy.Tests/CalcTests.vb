@@ -67,6 +67,7 @@ Public Class CalcTests
             Assert.Equal({"Warning", "This character is not allowed: -" & vbCrLf & "ASCII code: 45"}, Calc(f, "555 1" & vbLf & "556 -1"))
             Assert.Equal({"Error", "A data line has no space between wavelength and intensity."}, Calc(f, "555"))
             Assert.Equal({"Error", "A data line has no space between wavelength and intensity."}, Calc(f, "555 1" & vbLf & "556" & vbLf & "557 1"))
+            Assert.Equal({"Error", "Conversion from string ""1 0.5"" to type 'Double' is not valid."}, Calc(f, "555,1,0.5"))
             Assert.Equal({"Error", "The wavelength step does not match the chosen data format."}, Calc(f, "555 1" & vbLf & "560 1"))
             Ctl(Of RadioButton)(f, "RadioBtn5nm").Checked = True
             Assert.Equal({"Error", "The wavelength step does not match the chosen data format."}, Calc(f, "555 1" & vbLf & "560 1" & vbLf & "561 1"))

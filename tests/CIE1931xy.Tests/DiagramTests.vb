@@ -23,6 +23,8 @@ Public Class DiagramTests
 
             Ctl(Of TextBox)(f, "txtBoxCIEy").Text = ""
             Assert.Equal({"Information", "Please enter both x and y."}, ClickForMessage(f, "btnDrawPoint"))
+            Ctl(Of TextBox)(f, "txtBoxCIEy").Text = "y"
+            Assert.Equal({"Information", "Please enter both x and y."}, ClickForMessage(f, "btnDrawPoint"))
         End Using
     End Sub
 
