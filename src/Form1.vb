@@ -8,7 +8,7 @@ Public Class Form1
     Dim cie1931xyz(,) As Double, ccxy1931(,) As Double
     Dim Data_Row As Double, Offset, DrawNum, CalcNum As Integer, PeakLambda As Integer, CC_x As Double, CC_y As Double, TSV_X As Double, TSV_Y As Double, TSV_Z As Double, UCS_up As Double, UCS_vp As Double, PeakInt As Double
     Dim rgb_r As Double, rgb_g As Double, rgb_b As Double
-    Dim Axes_Width, Axes_Height, Grid_Width As Integer, pixelperxy As Double, O As Point
+    Dim Axes_Width, Axes_Height, Grid_Width As Integer, xyperpixel As Double, O As Point
     Dim LangFlag As Integer
     ''' <summary>
     ''' The history arrays are indexed like the grid rows, so result n is stored at n - 1.
@@ -36,10 +36,10 @@ Public Class Form1
             x = CDbl(txtBoxCIEx.Text)
             y = CDbl(txtBoxCIEy.Text)
 
-            ' pixelperxy is units per pixel, 0.8 / 600 ≈ 0.001333, so x = 0.3 lands 225 px right
+            ' xyperpixel is units per pixel, 0.8 / 600 ≈ 0.001333, so x = 0.3 lands 225 px right
             ' of O. y is measured up from the axes bottom at O.Y + 675.
-            SX = O.X + x / pixelperxy
-            SY = O.Y + Axes_Height - y / pixelperxy
+            SX = O.X + x / xyperpixel
+            SY = O.Y + Axes_Height - y / xyperpixel
             ' The pink ring is drawn first so the black dot sits on top of it.
             g.DrawEllipse(penDp, SX - 3, SY - 3, 6, 6)
             g.DrawEllipse(penBp, SX - 2, SY - 2, 4, 4)
@@ -76,7 +76,7 @@ Public Class Form1
         Axes_Height = Axes_Width * 9 / 8
         ' 600 / 40 = 15 px, and 15 * 0.8 / 600 = 0.02.
         Grid_Width = Axes_Width / 40   ' grids represent 0.02 unit
-        pixelperxy = 0.8 / Axes_Width  ' pixel per cc
+        xyperpixel = 0.8 / Axes_Width  ' xy units per pixel
 
         ' The axes' top-left corner, with room on the left and below for the axis values.
         O = New Point(50, 20)
@@ -86,7 +86,7 @@ Public Class Form1
             Dim sum As Double = cie1931xyz(i, 1) + cie1931xyz(i, 2) + cie1931xyz(i, 3)
             ccxy1931(i, 0) = cie1931xyz(i, 1) / sum
             ccxy1931(i, 1) = cie1931xyz(i, 2) / sum
-            locus(i) = New Point(O.X + ccxy1931(i, 0) / pixelperxy, O.Y + Axes_Height - ccxy1931(i, 1) / pixelperxy)
+            locus(i) = New Point(O.X + ccxy1931(i, 0) / xyperpixel, O.Y + Axes_Height - ccxy1931(i, 1) / xyperpixel)
         Next
 
         ' The diagram is drawn once on a copy of the background picture. Canvas, a clone of it,
