@@ -13,7 +13,7 @@ Public Class Form1
     ''' <summary>
     ''' The history arrays are indexed like the grid rows, so result n is stored at n - 1.
     ''' </summary>
-    Dim strDataInput() As String, strTSV_X() As Double, strTSV_Y() As Double, strTSV_Z() As Double, strUCS_up() As Double, strUCS_vp() As Double
+    Dim strDataInput() As String, recTSV_X() As Double, recTSV_Y() As Double, recTSV_Z() As Double, recUCS_up() As Double, recUCS_vp() As Double
     Dim LabelText(,) As String, ButtonText(,) As String, GroupBoxText() As String, MessageTitleText(,) As String, MessageInfoText(,) As String, MessageExclamText(,) As String, MessageErrorText(,) As String, HelpText() As String
     ''' <summary>
     ''' pdata(j, 0) is a wavelength and pdata(j, 1) its intensity.
@@ -262,11 +262,11 @@ Public Class Form1
         DataGridViewRec.CurrentCell = DataGridViewRec(0, 0)
         ' A bound of 10 gives indexes 0 to 10, and ReDim without Preserve clears the old values.
         ReDim strDataInput(10)
-        ReDim strTSV_X(10)
-        ReDim strTSV_Y(10)
-        ReDim strTSV_Z(10)
-        ReDim strUCS_up(10)
-        ReDim strUCS_vp(10)
+        ReDim recTSV_X(10)
+        ReDim recTSV_Y(10)
+        ReDim recTSV_Z(10)
+        ReDim recUCS_up(10)
+        ReDim recUCS_vp(10)
     End Sub
 
     ''' <summary>
@@ -550,11 +550,11 @@ Public Class Form1
             DataGridViewRec.Rows(CalcNum - 1).Cells(0).Value = CalcNum
 
             ReDim Preserve strDataInput(CalcNum)
-            ReDim Preserve strTSV_X(CalcNum)
-            ReDim Preserve strTSV_Y(CalcNum)
-            ReDim Preserve strTSV_Z(CalcNum)
-            ReDim Preserve strUCS_up(CalcNum)
-            ReDim Preserve strUCS_vp(CalcNum)
+            ReDim Preserve recTSV_X(CalcNum)
+            ReDim Preserve recTSV_Y(CalcNum)
+            ReDim Preserve recTSV_Z(CalcNum)
+            ReDim Preserve recUCS_up(CalcNum)
+            ReDim Preserve recUCS_vp(CalcNum)
         End If
 
         DataGridViewRec.CurrentCell = DataGridViewRec(0, CalcNum - 1)
@@ -566,11 +566,11 @@ Public Class Form1
         ' The raw box text is kept, not the cleaned copy, so selecting the row restores what was
         ' typed.
         strDataInput(CalcNum - 1) = txtBoxDataInput.Text
-        strTSV_X(CalcNum - 1) = TSV_X
-        strTSV_Y(CalcNum - 1) = TSV_Y
-        strTSV_Z(CalcNum - 1) = TSV_Z
-        strUCS_up(CalcNum - 1) = UCS_up
-        strUCS_vp(CalcNum - 1) = UCS_vp
+        recTSV_X(CalcNum - 1) = TSV_X
+        recTSV_Y(CalcNum - 1) = TSV_Y
+        recTSV_Z(CalcNum - 1) = TSV_Z
+        recUCS_up(CalcNum - 1) = UCS_up
+        recUCS_vp(CalcNum - 1) = UCS_vp
 
 
         ' These are built from x and y after the four-decimal rounding. b is set so that r + g + b
@@ -622,11 +622,11 @@ Public Class Form1
                 txtBoxUCSvp.Clear()
             Else
                 txtBoxDataInput.Text = strDataInput(i)
-                txtBoxTSVX.Text = strTSV_X(i).ToString
-                txtBoxTSVY.Text = strTSV_Y(i).ToString
-                txtBoxTSVZ.Text = strTSV_Z(i).ToString
-                txtBoxUCSup.Text = strUCS_up(i).ToString
-                txtBoxUCSvp.Text = strUCS_vp(i).ToString
+                txtBoxTSVX.Text = recTSV_X(i).ToString
+                txtBoxTSVY.Text = recTSV_Y(i).ToString
+                txtBoxTSVZ.Text = recTSV_Z(i).ToString
+                txtBoxUCSup.Text = recUCS_up(i).ToString
+                txtBoxUCSvp.Text = recUCS_vp(i).ToString
             End If
         Catch
         End Try
