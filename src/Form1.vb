@@ -6,7 +6,7 @@ Public Class Form1
     ''' to 470 are read, one per nm.
     ''' </summary>
     Dim cie1931xyz(,) As Double, ccxy1931(,) As Double
-    Dim Data_Row As Double, Offset, DrawNum, CalcNum As Integer, PeakLambda As Integer, CC_x As Double, CC_y As Double, TSV_X As Double, TSV_Y As Double, TSV_Z As Double, UCS_up As Double, UCS_vp As Double, PeakInt As Double
+    Dim Data_Row As Double, Offset, CalcNum As Integer, PeakLambda As Integer, CC_x As Double, CC_y As Double, TSV_X As Double, TSV_Y As Double, TSV_Z As Double, UCS_up As Double, UCS_vp As Double, PeakInt As Double
     Dim rgb_r As Double, rgb_g As Double, rgb_b As Double
     Dim Axes_Width, Axes_Height, Grid_Width As Integer, xyperpixel As Double, O As Point
     Dim LangFlag As Integer
@@ -288,7 +288,6 @@ Public Class Form1
 
         ' remove the tabs
         tmpStr = tmpStr.Replace(vbTab, " ")
-        tmpStr = tmpStr.Replace(" ", " ")
         ' convert the commas to spaces
         tmpStr = tmpStr.Replace(",", " ")
 
@@ -298,7 +297,7 @@ Public Class Form1
             ' Mid counts from 1 and Remove from 0, so Remove(Strlen - 1) drops the LF and
             ' Remove(Strlen - 2) drops the CR. For "1 2" plus CRLF (length 5) these are indexes 4
             ' and 3. Only CRLF pairs are stripped.
-            If Mid(tmpStr, Strlen, 1) = Chr(10) AndAlso Mid(tmpStr, Strlen - 1, 1) = Chr(13) Then
+            If Mid(tmpStr, Strlen, 1) = vbLf AndAlso Mid(tmpStr, Strlen - 1, 1) = vbCr Then
                 tmpStr = tmpStr.Remove(Strlen - 1, 1)
                 tmpStr = tmpStr.Remove(Strlen - 2, 1)
                 Strlen = Strlen - 2
@@ -319,7 +318,7 @@ Public Class Form1
         If Asc(Mid(tmpStr, 1, 1)) < Asc("0") Or Asc(Mid(tmpStr, 1, 1)) > Asc("9") Then
             For i = 1 To Strlen
                 ' first cut off all the extra lines before the data
-                If CStr(Mid(tmpStr, i, 1)) = Chr(10) AndAlso Asc(Mid(tmpStr, i + 1, 1)) >= Asc("0") AndAlso Asc(Mid(tmpStr, i + 1, 1)) <= Asc("9") Then
+                If Mid(tmpStr, i, 1) = vbLf AndAlso Asc(Mid(tmpStr, i + 1, 1)) >= Asc("0") AndAlso Asc(Mid(tmpStr, i + 1, 1)) <= Asc("9") Then
                     tmpStr = tmpStr.Remove(0, i)
                     Strlen = Strlen - i
                     Exit For
@@ -747,8 +746,7 @@ Public Class Form1
         OpenFileDialog1.FilterIndex = 0
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             Try
-                Dim myFilename As String = OpenFileDialog1.FileName
-                txtBoxDataInput.Text = My.Computer.FileSystem.ReadAllText(myFilename)
+                txtBoxDataInput.Text = My.Computer.FileSystem.ReadAllText(OpenFileDialog1.FileName)
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
