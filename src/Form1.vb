@@ -286,7 +286,7 @@ Public Class Form1
         TSV_Y = 0
         TSV_Z = 0
 
-        ' remove the tabs
+        ' convert the tabs to spaces
         tmpStr = tmpStr.Replace(vbTab, " ")
         ' convert the commas to spaces
         tmpStr = tmpStr.Replace(",", " ")
@@ -409,8 +409,7 @@ Public Class Form1
             ' spectrum with no wavelength in the table sums nothing.
             If pdata(0, 0) >= cie1931xyz(0, 0) Then
                 Offset = 471
-                ' find wavelength that first larger or equal to 380nm
-                ' i >= 470 cause wavelength is first large than 380
+                ' find the first table wavelength larger or equal to the start wavelength
                 For i = 0 To 470
                     If pdata(0, 0) <= cie1931xyz(i, 0) Then
                         Offset = i
@@ -430,15 +429,15 @@ Public Class Form1
             ' The table is read one row per nm, so data row i pairs with table row Offset + 5i.
             ' With Offset = 20, (470 - 20) / 5 = 90 and the last row used is 20 + 450 = 470.
             If pdata(0, 0) >= cie1931xyz(0, 0) Then
-                ' start wavelength(nm) >= 380
+                ' start wavelength(nm) >= 360
                 For i = 0 To (Math.Min(Data_Row, Math.Floor((470 - Offset) / 5)))
                     TSV_X += pdata(i, 1) * cie1931xyz(i * 5 + Offset, 1)
                     TSV_Y += pdata(i, 1) * cie1931xyz(i * 5 + Offset, 2)
                     TSV_Z += pdata(i, 1) * cie1931xyz(i * 5 + Offset, 3)
                 Next
             Else
-                ' start wavelength(nm) < 380
-                ' <= 94 cause 94 = (474 / 5)
+                ' start wavelength(nm) < 360
+                ' <= 94 because row 94 * 5 = 470 is the table's last
                 For i = 0 To Math.Min(94, (Data_Row - Offset))
                     TSV_X += pdata(i + Offset, 1) * cie1931xyz(i * 5, 1)
                     TSV_Y += pdata(i + Offset, 1) * cie1931xyz(i * 5, 2)
@@ -457,8 +456,7 @@ Public Class Form1
 
             If pdata(0, 0) >= cie1931xyz(0, 0) Then
                 Offset = 471
-                ' find wavelength that first larger or equal to 380nm
-                ' i >= 470 cause wavelength is first large than 380
+                ' find the first table wavelength larger or equal to the start wavelength
                 For i = 0 To 470
                     If pdata(0, 0) <= cie1931xyz(i, 0) Then
                         Offset = i
@@ -476,15 +474,15 @@ Public Class Form1
             End If
 
             If pdata(0, 0) >= cie1931xyz(0, 0) Then
-                ' start wavelength(nm) >= 380
+                ' start wavelength(nm) >= 360
                 For i = 0 To (Math.Min(Data_Row, (470 - Offset)))
                     TSV_X += pdata(i, 1) * cie1931xyz(i + Offset, 1)
                     TSV_Y += pdata(i, 1) * cie1931xyz(i + Offset, 2)
                     TSV_Z += pdata(i, 1) * cie1931xyz(i + Offset, 3)
                 Next
             Else
-                ' start wavelength(nm) < 380
-                ' <= 470cause 470 = (474 - 4)
+                ' start wavelength(nm) < 360
+                ' <= 470, the table's last row
                 For i = 0 To (Math.Min(470, (Data_Row - Offset)))
                     TSV_X += pdata(i + Offset, 1) * cie1931xyz(i, 1)
                     TSV_Y += pdata(i + Offset, 1) * cie1931xyz(i, 2)
